@@ -435,6 +435,8 @@ Imports System.Xml
             commandTermIndex = receivedStr.IndexOf(vbCrLf)
             'check the string for number of echo termination character and the prompt termination character
             Dim receivedStrArray() As Char = receivedStr.ToCharArray
+            ' The whole text read so far is counted again on each pass, so the count starts over.
+            receivedCommandTermCount = 0
             For cnt = 0 To receivedStr.Length - 1
                 ' Completion is judged by counting CR characters. This stays true whatever command
                 ' terminator was configured for outgoing commands.
@@ -506,6 +508,7 @@ Imports System.Xml
             receivedStr = CStr(receivedStr) & m_NIVisaSerialSession.ReadString(10)
             commandTermIndex = receivedStr.IndexOf(vbCrLf)
             Dim receivedStrArray() As Char = receivedStr.ToCharArray
+            receivedCommandTermCount = 0
             For cnt = 0 To receivedStr.Length - 1
                 If receivedStrArray(cnt) = vbCr Then
                     receivedCommandTermCount = receivedCommandTermCount + 1
@@ -610,6 +613,7 @@ Imports System.Xml
             receivedStr = CStr(receivedStr) & m_NIVisaSerialSession.ReadString(10)
             commandTermIndex = receivedStr.IndexOf(vbCrLf)
             Dim receivedStrArray() As Char = receivedStr.ToCharArray
+            receivedCommandTermCount = 0
             For cnt = 0 To receivedStr.Length - 1
                 If receivedStrArray(cnt) = vbCr Then
                     receivedCommandTermCount = receivedCommandTermCount + 1
@@ -697,6 +701,7 @@ Imports System.Xml
             receivedStr = CStr(receivedStr) & m_NIVisaSerialSession.ReadString(10)
             commandTermIndex = receivedStr.IndexOf(vbCrLf)
             Dim receivedStrArray() As Char = receivedStr.ToCharArray
+            receivedCommandTermCount = 0
             For cnt = 0 To receivedStr.Length - 1
                 If receivedStrArray(cnt) = vbCr Then
                     receivedCommandTermCount = receivedCommandTermCount + 1
@@ -1426,6 +1431,7 @@ Imports System.Xml
             commandTermIndex = returnStr.IndexOf(vbCrLf)
             'check the string for number of echo termination character and the prompt termination character
             Dim receivedStrArray() As Char = returnStr.ToCharArray
+            receivedCommandTermCount = 0
             For cnt = 0 To returnStr.Length - 1
                 If receivedStrArray(cnt) = vbCr Then
                     receivedCommandTermCount = receivedCommandTermCount + 1
@@ -1500,6 +1506,7 @@ Imports System.Xml
             commandTermIndex = returnStr.IndexOf(vbCrLf)
             'check the string for number of echo termination character and the prompt termination character
             Dim receivedStrArray() As Char = returnStr.ToCharArray
+            receivedCommandTermCount = 0
             For cnt = 0 To returnStr.Length - 1
                 If receivedStrArray(cnt) = vbCr Then
                     receivedCommandTermCount = receivedCommandTermCount + 1
@@ -1637,6 +1644,7 @@ Imports System.Xml
                 commandTermIndex = returnStr.IndexOf(vbCrLf)
                 'check the string for number of echo termination character and the prompt termination character
                 Dim receivedStrArray() As Char = returnStr.ToCharArray
+                receivedCommandTermCount = 0
                 For cnt = 0 To returnStr.Length - 1
                     If receivedStrArray(cnt) = vbCr Then
                         receivedCommandTermCount = receivedCommandTermCount + 1
