@@ -79,6 +79,112 @@ Partial Public Class Form1
 		ChangeAndWaitWavelengthValue.Maximum = CType(TwoPhotonLaser.CoherentLaser(intLaserNum).MaximumWavelength, Integer)
 	End Sub
 
+	''' <summary>
+	''' Copies the serial settings and the wavelength limits that Mai Tai laser intLaserNum reported
+	''' into its labels, the scroll bar and the wavelength spinner.
+	''' </summary>
+	Private Sub SetMaiTaiControls(ByVal intLaserNum As Integer)
+		MaiTaiLabel.Text = TwoPhotonLaser.MaiTaiLaser(intLaserNum).DeviceName
+		MaiTaiSerialPortNumber.Text = TwoPhotonLaser.MaiTaiLaser(intLaserNum).SerialPort.ToString
+		MaiTaiBaudRate.Text = TwoPhotonLaser.MaiTaiLaser(intLaserNum).BaudRate.ToString
+		MaiTaiDataBits.Text = TwoPhotonLaser.MaiTaiLaser(intLaserNum).DataBits.ToString
+		MaiTaiStopBits.Text = TwoPhotonLaser.MaiTaiLaser(intLaserNum).StopBits.ToString
+		MaiTaiParity.Text = CType(TwoPhotonLaser.MaiTaiLaser(intLaserNum).Parity, Parity).ToString
+
+		MaiTaiMinimumWavelengthLabel.Text = TwoPhotonLaser.MaiTaiLaser(intLaserNum).MinimumWavelength.ToString
+		MaiTaiMaximumWavelengthLabel.Text = TwoPhotonLaser.MaiTaiLaser(intLaserNum).MaximumWavelength.ToString
+
+		MaiTaiWavelengthScrollBar.Minimum = TwoPhotonLaser.MaiTaiLaser(intLaserNum).MinimumWavelength
+		MaiTaiWavelengthScrollBar.Maximum = TwoPhotonLaser.MaiTaiLaser(intLaserNum).MaximumWavelength
+
+		MaiTaiChangeAndWaitWavelengthValue.Minimum = TwoPhotonLaser.MaiTaiLaser(intLaserNum).MinimumWavelength
+		MaiTaiChangeAndWaitWavelengthValue.Maximum = TwoPhotonLaser.MaiTaiLaser(intLaserNum).MaximumWavelength
+	End Sub
+
+	''' <summary>
+	''' Loads the lasers named in the Prairie View configuration file and lists them, in slot order, in
+	''' the laser selection box.
+	''' </summary>
+	Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+		Dim configurationFile As String = GetPrairieConfigurationFile()
+		Dim xmlDoc As New XmlDocument
+		Dim LaserNum As Integer
+
+		If configurationFile = "" Then
+			MsgBox("The Prairie View configuration file was not found: ""Prairie View.exe"" must stand in the parent folder.", MsgBoxStyle.Critical, "Two Photon Laser")
+			Me.Close()
+			Return
+		End If
+		xmlDoc.Load(configurationFile)
+		TwoPhotonLaser = New Two_Photon__Laser.clsTwoPhotonLaser(xmlDoc.SelectSingleNode("//PV2PLaser"))
+		For LaserNum = 0 To TwoPhotonLaser.NumLasers - 1
+			LaserSelectionComboBox.Items.Add(TwoPhotonLaser.LaserName(LaserNum))
+		Next
+		LaserSelectionComboBox.SelectedIndex = 0
+		StatusQueryTimer.Start()
+	End Sub
+
+	''' <summary>
+	''' Shows the tab of the selected laser's type, 0 Coherent and 1 Mai Tai, with that laser's settings.
+	''' </summary>
+	Private Sub LaserSelectionComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LaserSelectionComboBox.SelectedIndexChanged
+		Select Case TwoPhotonLaser(LaserSelectionComboBox.SelectedIndex)
+			Case 0
+				TabControl1.SelectedTab = TabPage1
+				SetCoherentControls(LaserSelectionComboBox.SelectedIndex)
+			Case 1
+				TabControl1.SelectedTab = TabPage2
+				SetMaiTaiControls(LaserSelectionComboBox.SelectedIndex)
+		End Select
+	End Sub
+
+	''' <summary>
+	''' Shows the selected laser's live wavelength and power, and for a Chameleon its status and faults.
+	''' The shutter and on/off captions are left alone.
+	''' </summary>
+	Private Sub StatusQueryTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatusQueryTimer.Tick
+		Dim intLaserNum As Integer = LaserSelectionComboBox.SelectedIndex
+		Dim intKeySwitchStatus As Integer
+		Dim intTuningStatus As Integer
+
+		Select Case TwoPhotonLaser(intLaserNum)
+			Case 0
+				CurrentWavelengthLabel.Text = TwoPhotonLaser.GetLaserWavelength(intLaserNum).ToString
+				LaserPowerLabel.Text = TwoPhotonLaser.GetLaserPower(intLaserNum).ToString
+				LaserStatusLabel.Text = TwoPhotonLaser.CoherentLaser(intLaserNum).GetLaserStatus.ToString
+
+				intKeySwitchStatus = TwoPhotonLaser.CoherentLaser(intLaserNum).GetKeySwitchStatus
+				If intKeySwitchStatus = 0 Then
+					KeySwitchStatusLabel.Text = "OFF"
+				ElseIf intKeySwitchStatus = 1 Then
+					KeySwitchStatusLabel.Text = "ON"
+				Else
+					KeySwitchStatusLabel.Text = "Fault = " & intKeySwitchStatus.ToString
+				End If
+
+				intTuningStatus = TwoPhotonLaser.CoherentLaser(intLaserNum).GetTuningStatus
+				If intTuningStatus = 0 Then
+					WavelengthTuningStatusLabel.Text = "Ready"
+				ElseIf intTuningStatus = 1 Then
+					WavelengthTuningStatusLabel.Text = "Tuning in Progress"
+				ElseIf intTuningStatus = 2 Then
+					WavelengthTuningStatusLabel.Text = "Search for Modelock in progress"
+				Else
+					WavelengthTuningStatusLabel.Text = "Recovery Operation in progress"
+				End If
+
+				FaultsTextBox.Text = TwoPhotonLaser.CoherentLaser(intLaserNum).GetFaultStatus
+			Case 1
+				MaiTaiCurrentWavelengthLabel.Text = TwoPhotonLaser.GetLaserWavelength(intLaserNum).ToString
+				MaiTaiLaserPowerLabel.Text = TwoPhotonLaser.GetLaserPower(intLaserNum).ToString
+		End Select
+	End Sub
+
+	Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+		' A start without a configuration file closes the form before any laser was created.
+		If TwoPhotonLaser IsNot Nothing Then TwoPhotonLaser.Close()
+	End Sub
+
 	Private Sub MaiTaiShutterButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MaiTaiShutterButton.Click
 		' The button caption is the only record of the shutter state. It flips after the call,
 		' without reading the shutter back from the laser.
