@@ -1624,6 +1624,11 @@ Imports System.Xml
         'Loop through the values in the wavelengthStepArray.  Send the next wavelength value to the laser
         'pause until the laser has finished changing the wavelength
         For stepIndex = 0 To stepcnt - 1
+            ' Each step waits for its own reply, so the reply wait starts afresh.
+            bReadCommandTerminator = False
+            timeoutCount = 1
+            promptFound = False
+            startTime = Now()
             'create command str
             commandStr = "VW=" & wavelengthStepArray(stepIndex).ToString & m_CommandTerminatorString
             'add length of echo string to timeout count
