@@ -93,6 +93,13 @@ Public MustInherit Class LaserStandIn
         client.Close()
     End Sub
 
+    ''' <summary>Fills values from "name=value" pairs separated by spaces.</summary>
+    Protected Shared Sub Fill(ByVal values As Dictionary(Of String, String), ByVal pairs As String)
+        For Each pair As String In pairs.Split(" "c)
+            values(pair.Substring(0, pair.IndexOf("="c))) = pair.Substring(pair.IndexOf("="c) + 1)
+        Next
+    End Sub
+
     ''' <summary>The whole reply to one command, with its line endings, or Nothing for none.</summary>
     Protected MustOverride Function Answer(ByVal command As String) As String
 End Class
@@ -108,15 +115,11 @@ Public Class ChameleonStandIn
 
     Public Sub New(ByVal port As Integer)
         MyBase.New(port)
-        For Each setting As String In "S=0 VW=800 L=1 LBOH=1 SM=0 HM=0 LFP=1 ECHO=0 PROMPT=0".Split(" "c)
-            State(setting.Split("="c)(0)) = setting.Split("="c)(1)
-        Next
-        For Each reading As String In ("K=1 UF=1250 F=0 MDLK=1 D1C=28.5 D1T=20 D1ST=20 D1HST=23.1 D1SS=1 D1H=1520 D1V=1.8 D1TD=35 " &
+        Fill(State, "S=0 VW=800 L=1 LBOH=1 SM=0 HM=0 LFP=1 ECHO=0 PROMPT=0")
+        Fill(Readings, "K=1 UF=1250 F=0 MDLK=1 D1C=28.5 D1T=20 D1ST=20 D1HST=23.1 D1SS=1 D1H=1520 D1V=1.8 D1TD=35 " &
                 "D2C=28.7 D2T=20.1 D2ST=20 D2HST=23.3 D2SS=1 D2H=1518 D2V=1.9 D2TD=36 PHLDC=1 PZTMC=0 PZTXC=12.5 PZTYC=-3.2 " &
                 "PHLDP=1 PZTMP=0 PZTXP=8.4 PZTYP=1.1 PTRK=1 STPRPOS=15230 C=28.6 VT=30 VST=30 VD=40 VSS=1 LBOT=148 LBOST=148 " &
-                "LBOD=55 LBOSS=1 ET=45 EST=45 ED=30 ESS=1 PP=18 BT=25.4 LRS=1 HH=3040 SV=4.11 PI=PS0815 BB=3.1").Split(" "c)
-            Readings(reading.Split("="c)(0)) = reading.Split("="c)(1)
-        Next
+                "LBOD=55 LBOSS=1 ET=45 EST=45 ED=30 ESS=1 PP=18 BT=25.4 LRS=1 HH=3040 SV=4.11 PI=PS0815 BB=3.1")
     End Sub
 
     Protected Overrides Function Answer(ByVal command As String) As String
@@ -152,15 +155,10 @@ Public Class MaiTaiStandIn
 
     Public Sub New(ByVal port As Integer)
         MyBase.New(port)
-        State("WAV") = "800"
-        State("SHUT") = "0"
-        State("ON") = "0"
-        State("TIME:WATC") = "0"
-        For Each reading As String In ("WAV:MIN?=690nm WAV:MAX?=1040nm READ:PCTW?=100% *IDN?=Spectra-Physics,MaiTai,0,1.0 MODE?=PPOW " &
+        Fill(State, "WAV=800 SHUT=0 ON=0 TIME:WATC=0")
+        Fill(Readings, "WAV:MIN?=690nm WAV:MAX?=1040nm READ:PCTW?=100% *IDN?=Spectra-Physics,MaiTai,0,1.0 MODE?=PPOW " &
                 "PLAS:PCUR?=75.0 PLAS:POW?=10.50 READ:PLAS:SHGS?=1 PLAS:ERRC?=0 READ:PLAS:DIOD1:CURR?=25.1A " &
-                "READ:PLAS:DIOD1:TEMP?=20.5C READ:PLAS:DIOD2:CURR?=25.3A READ:PLAS:DIOD2:TEMP?=20.7C").Split(" "c)
-            Readings(reading.Split("="c)(0)) = reading.Split("="c)(1)
-        Next
+                "READ:PLAS:DIOD1:TEMP?=20.5C READ:PLAS:DIOD2:CURR?=25.3A READ:PLAS:DIOD2:TEMP?=20.7C")
     End Sub
 
     Protected Overrides Function Answer(ByVal command As String) As String
