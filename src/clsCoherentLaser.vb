@@ -285,11 +285,12 @@ Imports System.Xml
     End Sub
 
     ''' <summary>
-    ''' The session is disposed only when communication was requested at construction. Calling this
-    ''' more than once disposes the same session again.
+    ''' The session is disposed only when communication was requested at construction and a session
+    ''' was opened, which a missing element prevents. Calling this more than once disposes the same
+    ''' session again.
     ''' </summary>
     Public Sub Close()
-        If m_EstablishComm = True Then
+        If m_EstablishComm = True And m_NIVisaSerialSession IsNot Nothing Then
             'close serial port
             m_NIVisaSerialSession.Dispose()
         End If

@@ -150,10 +150,11 @@ Public Class clsSpectraPhysicsMaiTaiLaser
     End Sub
 
     ''' <summary>
-    ''' Disposes the session only when the constructor was asked to open one.
+    ''' Disposes the session only when the constructor was asked to open one and opened it; with
+    ''' no matching element it opened none.
     ''' </summary>
     Public Sub Close()
-        If Me.m_EstablishComm = True Then
+        If Me.m_EstablishComm = True And m_NIVisaSerialSession IsNot Nothing Then
             m_NIVisaSerialSession.Dispose()
         End If
     End Sub

@@ -97,6 +97,8 @@ Public Class HostTests
         lasers.Close()
         Assert.ThrowsAny(Of Exception)(Sub() lasers.GetLaserWavelength(0))
         Assert.ThrowsAny(Of Exception)(Sub() lasers.GetLaserWavelength(1))
+        ' A driver whose element is missing opened no session, and closes all the same.
+        Call New clsSpectraPhysicsMaiTaiLaser(3, True, Nothing, Configuration()).Close()
     End Sub
 
     <Fact>
