@@ -229,7 +229,8 @@ Public Class clsSpectraPhysicsMaiTaiLaser
     Public Function GetMaximumWavelength() As Double
         Dim commandStr As String = "WAV:MAX?" + Me.m_CommandTerminatorString
         Dim dResult As Double
-        dResult = CInt(Me.ReadNumberAndParseValue(commandStr, Me.QueryCommandTimeout, Me.m_LastWavelength, 2)) 'need to strip off "nm"
+        ' A reply that does not parse keeps the maximum already held, at first the one from the XML.
+        dResult = CInt(Me.ReadNumberAndParseValue(commandStr, Me.QueryCommandTimeout, Me.m_MaximumWavelength, 2)) 'need to strip off "nm"
         Return dResult
     End Function
 
