@@ -1629,6 +1629,7 @@ Imports System.Xml
             bReadCommandTerminator = False
             timeoutCount = 1
             promptFound = False
+            EchoStr = String.Empty
             startTime = Now()
             'create command str
             commandStr = "VW=" & wavelengthStepArray(stepIndex).ToString & m_CommandTerminatorString
