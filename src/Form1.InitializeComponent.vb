@@ -4,6 +4,7 @@ Imports System
 Imports System.Drawing
 Imports System.Drawing.Image
 Imports System.Windows.Forms
+Imports System.IO.Ports
 Imports NationalInstruments.VisaNS
 Imports System.ComponentModel
 Partial Public Class Form1
