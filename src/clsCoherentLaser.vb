@@ -461,7 +461,7 @@ Imports System.Xml
             Else
                 tNow = Now()
                 ' Elapsed time is measured in whole seconds with DateDiff, so the limit is coarse.
-                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1)
+                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow)
                 If dateDiffInSeconds >= EchoModeCommandTimeout Then
                     bReadCommandTerminator = True
                 End If
@@ -526,7 +526,7 @@ Imports System.Xml
                 bReadCommandTerminator = True
             Else
                 tNow = Now()
-                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1)
+                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow)
                 If dateDiffInSeconds >= commandTimeout Then
                     bReadCommandTerminator = True
                 End If
@@ -631,7 +631,7 @@ Imports System.Xml
                 bReadCommandTerminator = True
             Else
                 tNow = Now()
-                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1)
+                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow)
                 If dateDiffInSeconds >= commandTimeout Then
                     bReadCommandTerminator = True
                 End If
@@ -719,7 +719,7 @@ Imports System.Xml
                 bReadCommandTerminator = True
             Else
                 tNow = Now()
-                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1)
+                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow)
                 If dateDiffInSeconds >= commandTimeout Then
                     bReadCommandTerminator = True
                 End If
@@ -1449,7 +1449,7 @@ Imports System.Xml
                 bReadCommandTerminator = True
             Else
                 tNow = Now()
-                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1)
+                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow)
                 If dateDiffInSeconds >= SetShutterCommandTimeout Then
                     bReadCommandTerminator = True
                 End If
@@ -1524,7 +1524,7 @@ Imports System.Xml
                 bReadCommandTerminator = True
             Else
                 tNow = Now()
-                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1)
+                dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow)
                 If dateDiffInSeconds >= SetWavelengthCommandTimeout Then
                     bReadCommandTerminator = True
                 End If
@@ -1668,7 +1668,7 @@ Imports System.Xml
                     bReadCommandTerminator = True
                 Else
                     tNow = Now()
-                    dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1)
+                    dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow)
                     If dateDiffInSeconds >= SetWavelengthCommandTimeout Then
                         bReadCommandTerminator = True
                     End If
@@ -1701,7 +1701,7 @@ Imports System.Xml
                     End If
                 Else
                     tNow = Now()
-                    dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1)
+                    dateDiffInSeconds = DateDiff(DateInterval.Second, startTime, tNow)
                     ' The timeout is checked only after a nonzero reading. Reaching it ends the
                     ' wait without any error, and the next step is sent anyway.
                     If dateDiffInSeconds >= SetWavelengthAndWaitCommandTimeout Then
