@@ -75,8 +75,8 @@ Partial Public Class Form1
 		' NumericUpDown clamps its current Value into the new range. Setting Minimum first also
 		' works when the new range lies wholly above the old one, because Maximum is raised to
 		' match.
-		ChangeAndWaitWavelengthValue.Minimum = CType(TwoPhotonLaser.CoherentLaser(intLaserNum).MinimumWavelength, Integer)
-		ChangeAndWaitWavelengthValue.Maximum = CType(TwoPhotonLaser.CoherentLaser(intLaserNum).MaximumWavelength, Integer)
+		ChangeAndWaitWavelengthValue.Minimum = TwoPhotonLaser.CoherentLaser(intLaserNum).MinimumWavelength
+		ChangeAndWaitWavelengthValue.Maximum = TwoPhotonLaser.CoherentLaser(intLaserNum).MaximumWavelength
 	End Sub
 
 	''' <summary>

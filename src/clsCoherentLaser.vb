@@ -432,7 +432,7 @@ Imports System.Xml
             ' Each call returns at most 10 characters, or stops earlier at LF because the
             ' session's termination character is enabled. Longer replies are collected over
             ' several passes.
-            receivedStr = CStr(receivedStr) & m_NIVisaSerialSession.ReadString(10)
+            receivedStr = receivedStr & m_NIVisaSerialSession.ReadString(10)
             commandTermIndex = receivedStr.IndexOf(vbCrLf)
             'check the string for number of echo termination character and the prompt termination character
             Dim receivedStrArray() As Char = receivedStr.ToCharArray
@@ -506,7 +506,7 @@ Imports System.Xml
         Dim receivedStr As String = Nothing
         While bReadCommandTerminator = False
             'check the string for number of echo termination character and the prompt termination character
-            receivedStr = CStr(receivedStr) & m_NIVisaSerialSession.ReadString(10)
+            receivedStr = receivedStr & m_NIVisaSerialSession.ReadString(10)
             commandTermIndex = receivedStr.IndexOf(vbCrLf)
             Dim receivedStrArray() As Char = receivedStr.ToCharArray
             receivedCommandTermCount = 0
@@ -611,7 +611,7 @@ Imports System.Xml
         Dim receivedStr As String = Nothing
         While bReadCommandTerminator = False
             'check the string for number of echo termination character and the prompt termination character
-            receivedStr = CStr(receivedStr) & m_NIVisaSerialSession.ReadString(10)
+            receivedStr = receivedStr & m_NIVisaSerialSession.ReadString(10)
             commandTermIndex = receivedStr.IndexOf(vbCrLf)
             Dim receivedStrArray() As Char = receivedStr.ToCharArray
             receivedCommandTermCount = 0
@@ -699,7 +699,7 @@ Imports System.Xml
         Dim receivedStr As String = Nothing
         While bReadCommandTerminator = False
             'check the string for number of echo termination character and the prompt termination character
-            receivedStr = CStr(receivedStr) & m_NIVisaSerialSession.ReadString(10)
+            receivedStr = receivedStr & m_NIVisaSerialSession.ReadString(10)
             commandTermIndex = receivedStr.IndexOf(vbCrLf)
             Dim receivedStrArray() As Char = receivedStr.ToCharArray
             receivedCommandTermCount = 0
@@ -1428,7 +1428,7 @@ Imports System.Xml
         Dim returnStr As String = Nothing
         While bReadCommandTerminator = False
             'count the number of returns, and command terminators
-            returnStr = CStr(returnStr) & m_NIVisaSerialSession.ReadString(10)
+            returnStr = returnStr & m_NIVisaSerialSession.ReadString(10)
             commandTermIndex = returnStr.IndexOf(vbCrLf)
             'check the string for number of echo termination character and the prompt termination character
             Dim receivedStrArray() As Char = returnStr.ToCharArray
@@ -1503,7 +1503,7 @@ Imports System.Xml
         Dim returnStr As String = Nothing
         While bReadCommandTerminator = False
             'count the number of returns, and command terminators
-            returnStr = CStr(returnStr) & m_NIVisaSerialSession.ReadString(10)
+            returnStr = returnStr & m_NIVisaSerialSession.ReadString(10)
             commandTermIndex = returnStr.IndexOf(vbCrLf)
             'check the string for number of echo termination character and the prompt termination character
             Dim receivedStrArray() As Char = returnStr.ToCharArray
@@ -1584,8 +1584,8 @@ Imports System.Xml
         ' be positive, because a zero step makes the integer Mod throw DivideByZeroException.
         ' currentWavelength comes from GetWavelength, so if that query fails it is the last good
         ' in-range value and not a live reading.
-        remain = CInt(Abs(wavelength - currentWavelength)) Mod m_WavelengthStep
-        numSteps = CInt(Abs(wavelength - currentWavelength) - remain) \ m_WavelengthStep
+        remain = Abs(wavelength - currentWavelength) Mod m_WavelengthStep
+        numSteps = (Abs(wavelength - currentWavelength) - remain) \ m_WavelengthStep
         ' numSteps is 0 whenever the distance is smaller than one step, including a distance of
         ' zero. In that case exactly one command is sent, so a request for the current wavelength
         ' still resends it once.
@@ -1595,7 +1595,7 @@ Imports System.Xml
         ElseIf numSteps > 0 And remain = 0 Then
             ' An exact multiple needs no extra partial step. For example, 800 to 880 with a step
             ' of 40 sends 840 and then 880.
-            stepcnt = numSteps + 0
+            stepcnt = numSteps
         Else
             ' A leftover distance adds one shorter final step. For example, 800 to 900 with a step
             ' of 40 gives stepcnt = 3, which sends 840, 880 and 900.
@@ -1647,7 +1647,7 @@ Imports System.Xml
             Dim returnStr As String = Nothing
             While bReadCommandTerminator = False
                 'count the number of returns, and command terminators
-                returnStr = CStr(returnStr) & m_NIVisaSerialSession.ReadString(10)
+                returnStr = returnStr & m_NIVisaSerialSession.ReadString(10)
                 commandTermIndex = returnStr.IndexOf(vbCrLf)
                 'check the string for number of echo termination character and the prompt termination character
                 Dim receivedStrArray() As Char = returnStr.ToCharArray

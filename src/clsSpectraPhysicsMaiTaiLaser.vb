@@ -133,10 +133,10 @@ Public Class clsSpectraPhysicsMaiTaiLaser
             End If
 
             'Added 8/6/2012
-            CType(m_NIVisaSerialSession, MessageBasedSession).TerminationCharacterEnabled = True
+            m_NIVisaSerialSession.TerminationCharacterEnabled = True
             ' Replies are read up to a line feed no matter which command terminator is configured
             ' for writing. The read loops below count line feeds for the same reason.
-            CType(m_NIVisaSerialSession, MessageBasedSession).TerminationCharacter = CByte(&HA) 'ASCII code for "\n"
+            m_NIVisaSerialSession.TerminationCharacter = CByte(&HA) 'ASCII code for "\n"
 
             ' The watchdog is sent before the limit queries. The limits the laser reports then
             ' replace the values from the XML.

@@ -195,9 +195,9 @@ Imports System.Xml
 
         Select Case (m_LaserType(intLaserNum))
             Case 0
-                ShutterState = CType(CoherentLaser(intLaserNum).GetShutterStatus(), Integer)
+                ShutterState = CoherentLaser(intLaserNum).GetShutterStatus()
             Case 1
-                ShutterState = CType(MaiTaiLaser(intLaserNum).GetShutterStatus(), Integer)
+                ShutterState = MaiTaiLaser(intLaserNum).GetShutterStatus()
         End Select
 
         If ShutterState = 0 Then Return False Else Return True
@@ -227,8 +227,6 @@ Imports System.Xml
         If m_LaserOnOffControl(intLaserNum) Then
             Select Case (m_LaserType(intLaserNum))
                 Case 0
-                    ' Option Strict Off allows this assignment to convert the driver's result
-                    ' implicitly.
                     LaserState = CoherentLaser(intLaserNum).GetLaserStatus()
                 Case 1
                     LaserState = MaiTaiLaser(intLaserNum).GetOnOffState()
@@ -332,7 +330,7 @@ Imports System.Xml
         ' each line reflects the laser at the moment it is written.
         Select Case (m_LaserType(intLaserNum))
             Case 0
-                KeySwitchStatus = CType(CoherentLaser(intLaserNum).GetKeySwitchStatus(), Integer)
+                KeySwitchStatus = CoherentLaser(intLaserNum).GetKeySwitchStatus()
                 ' 0 shows OFF, 1 shows ON, and any other value shows its code, so 3 gives "Fault =
                 ' 3".
                 If KeySwitchStatus = 0 Then
@@ -343,7 +341,7 @@ Imports System.Xml
                     KeySwitchStatusString = "Fault = " & KeySwitchStatus.ToString()
                 End If
 
-                TuningStatus = CType(CoherentLaser(intLaserNum).GetTuningStatus(), Integer)
+                TuningStatus = CoherentLaser(intLaserNum).GetTuningStatus()
                 ' Every value other than 0, 1 or 2, including negative ones, is shown as a
                 ' recovery operation.
                 If TuningStatus = 0 Then
@@ -380,7 +378,7 @@ Imports System.Xml
                     Diode2ServoStatusString = "Fault = " & Diode2ServoStatus.ToString()
                 End If
 
-                CavityPeakHold = CType(CoherentLaser(intLaserNum).GetCavityPeakHold(), Integer)
+                CavityPeakHold = CoherentLaser(intLaserNum).GetCavityPeakHold()
                 ' This two-state flag and the ones below treat 0 as Off or Auto and any nonzero
                 ' value as On or Manual.
                 If CavityPeakHold = 0 Then
@@ -389,35 +387,35 @@ Imports System.Xml
                     CavityPeakHoldString = "On"
                 End If
 
-                CavityPZTMode = CType(CoherentLaser(intLaserNum).GetCavityPZTMode(), Integer)
+                CavityPZTMode = CoherentLaser(intLaserNum).GetCavityPZTMode()
                 If CavityPZTMode = 0 Then
                     CavityPZTModeString = "Auto"
                 Else
                     CavityPZTModeString = "Manual"
                 End If
 
-                PumpPeakHold = CType(CoherentLaser(intLaserNum).GetPumpPeakHold(), Integer)
+                PumpPeakHold = CoherentLaser(intLaserNum).GetPumpPeakHold()
                 If PumpPeakHold = 0 Then
                     PumpPeakHoldString = "Off"
                 Else
                     PumpPeakHoldString = "On"
                 End If
 
-                PumpPZTMode = CType(CoherentLaser(intLaserNum).GetPumpPZTMode(), Integer)
+                PumpPZTMode = CoherentLaser(intLaserNum).GetPumpPZTMode()
                 If PumpPZTMode = 0 Then
                     PumpPZTModeString = "Auto"
                 Else
                     PumpPZTModeString = "Manual"
                 End If
 
-                PowerTrack = CType(CoherentLaser(intLaserNum).GetPowerTrack(), Integer)
+                PowerTrack = CoherentLaser(intLaserNum).GetPowerTrack()
                 If PowerTrack = 0 Then
                     PowerTrackString = "Off"
                 Else
                     PowerTrackString = "On"
                 End If
 
-                LightLoopServoStatus = CType(CoherentLaser(intLaserNum).GetLightLoopServoStatus(), Integer)
+                LightLoopServoStatus = CoherentLaser(intLaserNum).GetLightLoopServoStatus()
                 If LightLoopServoStatus = 0 Then
                     LightLoopServoStatusString = "Open"
                 ElseIf LightLoopServoStatus = 1 Then
@@ -439,21 +437,21 @@ Imports System.Xml
                     HomedStatusString = "Unknown Status"
                 End If
 
-                LBOHeaterStatus = CType(CoherentLaser(intLaserNum).GetLBOHeaterStatus(), Integer)
+                LBOHeaterStatus = CoherentLaser(intLaserNum).GetLBOHeaterStatus()
                 If LBOHeaterStatus = 0 Then
                     LBOHeaterStatusString = "LBO Heater Off"
                 Else
                     LBOHeaterStatusString = "LBO Heater On"
                 End If
 
-                SearchModelockingStatus = CType(CoherentLaser(intLaserNum).GetSearchModeLockingStatus(), Integer)
+                SearchModelockingStatus = CoherentLaser(intLaserNum).GetSearchModeLockingStatus()
                 If SearchModelockingStatus = 0 Then
                     SearchModelockingStatusString = "Disabled"
                 Else
                     SearchModelockingStatusString = "Enabled"
                 End If
 
-                ModeLockedStatus = CType(CoherentLaser(intLaserNum).GetModeLockedStatus(), Integer)
+                ModeLockedStatus = CoherentLaser(intLaserNum).GetModeLockedStatus()
                 ' Any value other than 0 or 1 is shown as CW.
                 If ModeLockedStatus = 0 Then
                     ModeLockedStatusString = "Standby"
@@ -463,7 +461,7 @@ Imports System.Xml
                     ModeLockedStatusString = "CW"
                 End If
 
-                VanadateTemperatureServoStatus = CType(CoherentLaser(intLaserNum).GetVanadateTemperatureServoStatus(), Integer)
+                VanadateTemperatureServoStatus = CoherentLaser(intLaserNum).GetVanadateTemperatureServoStatus()
                 If VanadateTemperatureServoStatus = 0 Then
                     VanadateTemperatureServoStatusString = "Open"
                 ElseIf VanadateTemperatureServoStatus = 1 Then
@@ -474,7 +472,7 @@ Imports System.Xml
                     VanadateTemperatureServoStatusString = "Fault = " & VanadateTemperatureServoStatus.ToString()
                 End If
 
-                LBOTemperatureServoStatus = CType(CoherentLaser(intLaserNum).GetLBOTemperatureServoStatus(), Integer)
+                LBOTemperatureServoStatus = CoherentLaser(intLaserNum).GetLBOTemperatureServoStatus()
                 If LBOTemperatureServoStatus = 0 Then
                     LBOTemperatureServoStatusString = "Open"
                 ElseIf LBOTemperatureServoStatus = 1 Then
@@ -485,7 +483,7 @@ Imports System.Xml
                     LBOTemperatureServoStatusString = "Fault = " & LBOTemperatureServoStatus.ToString()
                 End If
 
-                EtalonTemperatureServoStatus = CType(CoherentLaser(intLaserNum).GetEtalonTemperatureServoStatus(), Integer)
+                EtalonTemperatureServoStatus = CoherentLaser(intLaserNum).GetEtalonTemperatureServoStatus()
                 If EtalonTemperatureServoStatus = 0 Then
                     EtalonTemperatureServoStatusString = "Open"
                 ElseIf EtalonTemperatureServoStatus = 1 Then
