@@ -495,61 +495,61 @@ Imports System.Xml
                 End If
 
                 If intAction = 0 Then
-                    ' Each display line ends with Chr(13) & Chr(10), the Windows CR LF line break.
-                    LaserStatusString = "Error Code:  " & CoherentLaser(intLaserNum).GetFaultStatus() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Key Switch:  " & KeySwitchStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Wavelength Tuning Status:  " & TuningStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 1 Current (amps):  " & CoherentLaser(intLaserNum).GetDiode1Current().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 1 Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode1Temperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 1 Set Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode1SetTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 1 Heat Sink Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode1HeatSinkTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 1 Temperature Servo Status:  " & Diode1ServoStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 1 Hours:  " & CoherentLaser(intLaserNum).GetDiode1Hours().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 1 Voltage (volts):  " & CoherentLaser(intLaserNum).GetDiode1Voltage().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 1 Servo Drive Setting:  " & CoherentLaser(intLaserNum).GetDiode1ServoDriveSetting().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 2 Current (amps):  " & CoherentLaser(intLaserNum).GetDiode2Current().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 2 Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode2Temperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 2 Set Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode2SetTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 2 Heat Sink Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode2HeatSinkTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 2 Temperature Servo Status:  " & Diode2ServoStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 2 Hours:  " & CoherentLaser(intLaserNum).GetDiode2Hours().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 2 Voltage (volts):  " & CoherentLaser(intLaserNum).GetDiode2Voltage().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 2 Servo Drive Setting:  " & CoherentLaser(intLaserNum).GetDiode2ServoDriveSetting().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Cavity Peak Hold:  " & CavityPeakHoldString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Cavity PZT Mode:  " & CavityPZTModeString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Cavity PZT X (volts):  " & CoherentLaser(intLaserNum).GetCavityPZTX().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Cavity PZT Y (volts):  " & CoherentLaser(intLaserNum).GetCavityPZTY().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Pump Peak Hold:  " & PumpPeakHoldString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Pump PZT Mode:  " & PumpPZTModeString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Pump PZT X (volts):  " & CoherentLaser(intLaserNum).GetPumpPZTX().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Pump PZT Y (volts):  " & CoherentLaser(intLaserNum).GetpumpPZTY().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Power Track:  " & PowerTrackString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Tuning Motor Position (steps):  " & CoherentLaser(intLaserNum).GetTuningMotorPosition().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Average Diode Current (amps):  " & CoherentLaser(intLaserNum).GetAverageDiodeCurrent().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Pump Power Setpoint:  " & CoherentLaser(intLaserNum).GetPumpPowerSetpoint().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Baseplate Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetBasePlateTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Light Loop Servo Status:  " & LightLoopServoStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Head Hours:  " & CoherentLaser(intLaserNum).GetHeadHours().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Power Supply Software Version:  " & CoherentLaser(intLaserNum).GetPowerSupplySoftwareVersion & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Power Supply ID:  " & CoherentLaser(intLaserNum).GetPowerSupplyID & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Battery Voltage (volts):  " & CoherentLaser(intLaserNum).GetBatteryVoltage().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Tuning Motor Homed:  " & HomedStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "LBO Heater:  " & LBOHeaterStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "LBO Heater Status:  " & LBOHeaterStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Mode Locked:  " & ModeLockedStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Search Modelocking:  " & SearchModelockingStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Vanadate Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetVanadateTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Vanadate Set Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetVanadateSetTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Vanadate Temperature Servo Drive Setting:  " & CoherentLaser(intLaserNum).GetVanadateTemperatureServoSetting().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Vanadate Temperature Servo Status:  " & VanadateTemperatureServoStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "LBO Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetLBOTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "LBO Set Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetLBOSetTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "LBO Temperature Servo Drive Setting:  " & CoherentLaser(intLaserNum).GetLBOTemperatureServoSetting().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "LBO Temperature Servo Status:  " & LBOTemperatureServoStatusString & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Etalon Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetEtalonTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Etalon Set Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetEtalonSetTemperature().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Etalon Temperature Servo Drive Setting:  " & CoherentLaser(intLaserNum).GetEtalonTemperatureServoSetting().ToString() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Etalon Temperature Servo Status:  " & EtalonTemperatureServoStatusString & Chr(13) & Chr(10)
+                    ' Each display line ends with vbCrLf, the Windows CR LF line break.
+                    LaserStatusString = "Error Code:  " & CoherentLaser(intLaserNum).GetFaultStatus() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Key Switch:  " & KeySwitchStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Wavelength Tuning Status:  " & TuningStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 1 Current (amps):  " & CoherentLaser(intLaserNum).GetDiode1Current().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 1 Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode1Temperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 1 Set Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode1SetTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 1 Heat Sink Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode1HeatSinkTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 1 Temperature Servo Status:  " & Diode1ServoStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 1 Hours:  " & CoherentLaser(intLaserNum).GetDiode1Hours().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 1 Voltage (volts):  " & CoherentLaser(intLaserNum).GetDiode1Voltage().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 1 Servo Drive Setting:  " & CoherentLaser(intLaserNum).GetDiode1ServoDriveSetting().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 2 Current (amps):  " & CoherentLaser(intLaserNum).GetDiode2Current().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 2 Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode2Temperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 2 Set Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode2SetTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 2 Heat Sink Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetDiode2HeatSinkTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 2 Temperature Servo Status:  " & Diode2ServoStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 2 Hours:  " & CoherentLaser(intLaserNum).GetDiode2Hours().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 2 Voltage (volts):  " & CoherentLaser(intLaserNum).GetDiode2Voltage().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 2 Servo Drive Setting:  " & CoherentLaser(intLaserNum).GetDiode2ServoDriveSetting().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Cavity Peak Hold:  " & CavityPeakHoldString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Cavity PZT Mode:  " & CavityPZTModeString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Cavity PZT X (volts):  " & CoherentLaser(intLaserNum).GetCavityPZTX().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Cavity PZT Y (volts):  " & CoherentLaser(intLaserNum).GetCavityPZTY().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Pump Peak Hold:  " & PumpPeakHoldString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Pump PZT Mode:  " & PumpPZTModeString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Pump PZT X (volts):  " & CoherentLaser(intLaserNum).GetPumpPZTX().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Pump PZT Y (volts):  " & CoherentLaser(intLaserNum).GetpumpPZTY().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Power Track:  " & PowerTrackString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Tuning Motor Position (steps):  " & CoherentLaser(intLaserNum).GetTuningMotorPosition().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Average Diode Current (amps):  " & CoherentLaser(intLaserNum).GetAverageDiodeCurrent().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Pump Power Setpoint:  " & CoherentLaser(intLaserNum).GetPumpPowerSetpoint().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Baseplate Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetBasePlateTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Light Loop Servo Status:  " & LightLoopServoStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Head Hours:  " & CoherentLaser(intLaserNum).GetHeadHours().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Power Supply Software Version:  " & CoherentLaser(intLaserNum).GetPowerSupplySoftwareVersion & vbCrLf
+                    LaserStatusString = LaserStatusString & "Power Supply ID:  " & CoherentLaser(intLaserNum).GetPowerSupplyID & vbCrLf
+                    LaserStatusString = LaserStatusString & "Battery Voltage (volts):  " & CoherentLaser(intLaserNum).GetBatteryVoltage().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Tuning Motor Homed:  " & HomedStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "LBO Heater:  " & LBOHeaterStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "LBO Heater Status:  " & LBOHeaterStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Mode Locked:  " & ModeLockedStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Search Modelocking:  " & SearchModelockingStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Vanadate Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetVanadateTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Vanadate Set Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetVanadateSetTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Vanadate Temperature Servo Drive Setting:  " & CoherentLaser(intLaserNum).GetVanadateTemperatureServoSetting().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Vanadate Temperature Servo Status:  " & VanadateTemperatureServoStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "LBO Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetLBOTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "LBO Set Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetLBOSetTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "LBO Temperature Servo Drive Setting:  " & CoherentLaser(intLaserNum).GetLBOTemperatureServoSetting().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "LBO Temperature Servo Status:  " & LBOTemperatureServoStatusString & vbCrLf
+                    LaserStatusString = LaserStatusString & "Etalon Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetEtalonTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Etalon Set Temperature (Celcius):  " & CoherentLaser(intLaserNum).GetEtalonSetTemperature().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Etalon Temperature Servo Drive Setting:  " & CoherentLaser(intLaserNum).GetEtalonTemperatureServoSetting().ToString() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Etalon Temperature Servo Status:  " & EtalonTemperatureServoStatusString & vbCrLf
                 Else
                     ' The startup folder must be writable. Repeated calls keep adding reports to
                     ' the same file.
@@ -637,16 +637,16 @@ Imports System.Xml
                 If intAction = 0 Then
                     ' The Mai Tai report has far fewer fields. Its values are joined without
                     ' ToString and rely on implicit conversion under Option Strict Off.
-                    LaserStatusString = "Error Code:  " & MaiTaiLaser(intLaserNum).GetPumpLaserErrorCode() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Mode:  " & MaiTaiLaser(intLaserNum).GetMode() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Pump Laser Current Percentage:  " & MaiTaiLaser(intLaserNum).GetPumpLaserCurrentPercent() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Pump Laser Power:  " & MaiTaiLaser(intLaserNum).GetPumpLaserPower() & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Pump Laser SHG Status:  " & MaiTaiLaser(intLaserNum).GetPumpLaserSHGStatus() & Chr(13) & Chr(10)
+                    LaserStatusString = "Error Code:  " & MaiTaiLaser(intLaserNum).GetPumpLaserErrorCode() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Mode:  " & MaiTaiLaser(intLaserNum).GetMode() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Pump Laser Current Percentage:  " & MaiTaiLaser(intLaserNum).GetPumpLaserCurrentPercent() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Pump Laser Power:  " & MaiTaiLaser(intLaserNum).GetPumpLaserPower() & vbCrLf
+                    LaserStatusString = LaserStatusString & "Pump Laser SHG Status:  " & MaiTaiLaser(intLaserNum).GetPumpLaserSHGStatus() & vbCrLf
                     ' Diode selectors 1 and 2 are passed to the driver as one-based numbers.
-                    LaserStatusString = LaserStatusString & "Diode 1 Current:  " & MaiTaiLaser(intLaserNum).GetDiodeCurrent(1) & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 1 Temperature:  " & MaiTaiLaser(intLaserNum).GetDiodeTemperature(1) & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 2 Current:  " & MaiTaiLaser(intLaserNum).GetDiodeCurrent(2) & Chr(13) & Chr(10)
-                    LaserStatusString = LaserStatusString & "Diode 2 Temperature:  " & MaiTaiLaser(intLaserNum).GetDiodeTemperature(2) & Chr(13) & Chr(10)
+                    LaserStatusString = LaserStatusString & "Diode 1 Current:  " & MaiTaiLaser(intLaserNum).GetDiodeCurrent(1) & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 1 Temperature:  " & MaiTaiLaser(intLaserNum).GetDiodeTemperature(1) & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 2 Current:  " & MaiTaiLaser(intLaserNum).GetDiodeCurrent(2) & vbCrLf
+                    LaserStatusString = LaserStatusString & "Diode 2 Temperature:  " & MaiTaiLaser(intLaserNum).GetDiodeTemperature(2) & vbCrLf
                 Else
                     ' This is the same file the Coherent branch writes, so reports for both laser
                     ' types accumulate in one log.
