@@ -176,7 +176,7 @@ Imports System.Xml
     ''' This is the number of zero tuning-status readings required before a wavelength step counts
     ''' as finished.
     ''' </summary>
-    Private Const NumSucessfuleTuningStatusOK As Integer = 5
+    Private Const NumSuccessfulTuningStatusOK As Integer = 5
 
     ''' <summary>
     ''' When False, no serial session is created. Only the configuration properties are then usable,
@@ -1310,7 +1310,7 @@ Imports System.Xml
     ''' gives "4 = LBO Temperature Fault10 = Baseplate Temp. Fault".
     ''' </summary>
     Public Function GenerateFaultString(ByVal faultList As String) As String
-        Dim commaIndex As Integer
+        Dim separatorIndex As Integer
         Dim nextDigit As String
         Dim tempStr As String
         Dim numErr As Integer
@@ -1318,11 +1318,11 @@ Imports System.Xml
         Dim cnt As Integer = 0
 
         'Generate the fault description string
-        'find comma index
-        commaIndex = faultList.IndexOf("&")
+        'find the index of the first "&" separator
+        separatorIndex = faultList.IndexOf("&")
         ' Empty or non-numeric text makes CInt throw InvalidCastException. Nothing in this method
         ' catches it, so the exception reaches the caller.
-        If commaIndex = -1 Then
+        If separatorIndex = -1 Then
             'only one error, return the error string
             numErr = CInt(faultList)
             ' Codes outside the table are reported as "n = Undefined" and do not index the array.
@@ -1336,9 +1336,9 @@ Imports System.Xml
             tempStr = String.Copy(faultList)
             ' The text before each "&" is converted and consumed. The part after the last "&" is
             ' handled after the loop.
-            While commaIndex <> -1
-                nextDigit = tempStr.Substring(0, commaIndex)
-                Dim tempStr1 As String = tempStr.Substring(commaIndex + 1)
+            While separatorIndex <> -1
+                nextDigit = tempStr.Substring(0, separatorIndex)
+                Dim tempStr1 As String = tempStr.Substring(separatorIndex + 1)
                 numErr = CInt(nextDigit)
                 If numErr < 0 Or numErr > FaultStrings.Length - 1 Then
                     faultString = faultString & numErr.ToString & " = Undefined"
@@ -1346,7 +1346,7 @@ Imports System.Xml
                     faultString = faultString & Me.FaultStrings(numErr)
                 End If
                 tempStr = String.Copy(tempStr1)
-                commaIndex = tempStr.IndexOf("&")
+                separatorIndex = tempStr.IndexOf("&")
             End While
             'pick out and convert the last fault number
             numErr = CInt(tempStr)
@@ -1554,7 +1554,7 @@ Imports System.Xml
         Dim promptFound As Boolean = False
         Dim EchoStr As String = String.Empty
         Dim EchoLen As Integer = 0
-        Dim numSteps, remain, tnum, stepcnt As Integer
+        Dim numSteps, remain, direction, stepcnt As Integer
         Dim numGoodTuningStatusValues As Integer
         Dim tuningStatusValue As Integer
 
@@ -1609,14 +1609,14 @@ Imports System.Xml
         If wavelength >= currentWavelength Then
             ' Equal wavelengths take the upward direction, but with a single step that entry is
             ' replaced by the target anyway.
-            tnum = 1
+            direction = 1
         Else
-            tnum = -1
+            direction = -1
         End If
         'now create wavelengthArray
         tempWavelength = currentWavelength
         For cnt = 0 To stepcnt - 1
-            wavelengthStepArray(cnt) = tempWavelength + (m_WavelengthStep * tnum)
+            wavelengthStepArray(cnt) = tempWavelength + (m_WavelengthStep * direction)
             tempWavelength = wavelengthStepArray(cnt)
         Next cnt
         'final value
@@ -1686,7 +1686,7 @@ Imports System.Xml
             numGoodTuningStatusValues = 0
             ' A nonzero status does not reset the count. So the five zero readings need not be
             ' consecutive; only their total counts.
-            While Not bReadCommandTerminator And numGoodTuningStatusValues < NumSucessfuleTuningStatusOK
+            While Not bReadCommandTerminator And numGoodTuningStatusValues < NumSuccessfulTuningStatusOK
                 ' Each poll costs at least 200 ms. A step that is done at once still takes about 5
                 ' x 200 ms plus the 1 s pause below, roughly 2 s plus query time, so three steps
                 ' take at least about 6 s.
@@ -1696,7 +1696,7 @@ Imports System.Xml
                 'laser has completed the current tuning step.
                 If (tuningStatusValue = 0) Then
                     numGoodTuningStatusValues = numGoodTuningStatusValues + 1
-                    If numGoodTuningStatusValues >= NumSucessfuleTuningStatusOK Then
+                    If numGoodTuningStatusValues >= NumSuccessfulTuningStatusOK Then
                         bReadCommandTerminator = True
                     End If
                 Else
@@ -1708,7 +1708,7 @@ Imports System.Xml
                         bReadCommandTerminator = True
                         ' Forcing the count to the limit also satisfies the While condition, so
                         ' the loop exits on the timeout path.
-                        numGoodTuningStatusValues = NumSucessfuleTuningStatusOK
+                        numGoodTuningStatusValues = NumSuccessfulTuningStatusOK
                     End If
                 End If
             End While

@@ -692,8 +692,8 @@ Public Class clsSpectraPhysicsMaiTaiLaser
     ''' counts as on.
     ''' </summary>
     Public Function GetOnOffState() As Integer
-        Dim powerMW As Double = Me.GetPower() / 1000  'convert to watts
-        If powerMW > 0.01 Then
+        Dim powerWatts As Double = Me.GetPower() / 1000  'convert to watts
+        If powerWatts > 0.01 Then
             Return 1 'on
         Else
             Return 0  'off
